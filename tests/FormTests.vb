@@ -1,0 +1,60 @@
+''' <summary>
+''' Drives Form1 and opdisp as shown windows, so it needs a display (xvfb-run).
+''' All tests stay in this one class, so they run one after another.
+''' </summary>
+Public Class FormTests
+
+    Private Function ShownForm1() As Form1
+        Dim f As New Form1
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Function Headings(f As Form1) As String
+        Return String.Join(" / ", f.tblHTag.Rows.Cast(Of DataRow).Select(Function(r) r("タグ") & "," & r("見出し")))
+    End Function
+
+    <Fact>
+    Public Sub TimeoutOptionSavesOnSetAndKeepsOnCancel()
+        My.Settings.Timeout = 10
+        My.Settings.Save()
+        Using dlg As New opdisp
+            dlg.Show()
+            Assert.Equal("10", dlg.txtTimout.Text)
+            dlg.txtTimout.Text = "3"
+            dlg.cmdSet.PerformClick()
+        End Using
+        My.Settings.Reload()
+        Assert.Equal(3, My.Settings.Timeout)
+
+        Using dlg As New opdisp
+            dlg.Show()
+            dlg.txtTimout.Text = "7"
+            dlg.cmdCancel.PerformClick()
+        End Using
+        My.Settings.Reload()
+        Assert.Equal(3, My.Settings.Timeout)
+
+        My.Settings.Timeout = 10
+        My.Settings.Save()
+    End Sub
+
+    <Fact>
+    Public Sub HeadingRulesListLevelsStripTagsAndSkipUnclosed()
+        Using f = ShownForm1()
+            f.GetHTag("<title>t</title><h1>大見出し</h1>" & vbCrLf & "<h4>閉じない<h2 class=""x"">中<b>見</b>出し</h2><h3><img src=""a.png""></h3>")
+            Assert.Equal("H1,大見出し / H2,中見出し / H3,【画像】", Headings(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveDataIsOneLinePerHeadingRow()
+        Using f = ShownForm1()
+            Assert.Equal("", f.SetSaveDat())
+            f.tblHTag.Rows.Add("H2", "見出し")
+            f.tblHTag.Rows.Add("H3", "小")
+            Assert.Equal("H2,見出し" & vbCrLf & "H3,小" & vbCrLf, f.SetSaveDat())
+        End Using
+    End Sub
+End Class
