@@ -51,7 +51,7 @@ Public Class Form1
 
         ' Encoded so spaces and non-ASCII keywords survive in the query string.
         sKeyWord = System.Web.HttpUtility.UrlEncode(sKeyWord)
-        Dim sURL As String = "https://www.google.com/search?hl=ja&lr=lang_ja&ie=utf-8&oe=utf-8&num=15&q=" & sKeyWord
+        Dim sURL As String = My.Settings.SearchURL & sKeyWord
         Dim sData As String = GetWeb(sURL, USERAGENT)
         ' This depends on the class names in Google's markup. If they change, nothing matches and
         ' the list stays empty.

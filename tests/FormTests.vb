@@ -11,6 +11,18 @@ Public Class FormTests
         Return f
     End Function
 
+    ''' <summary>
+    ''' Starts a SearchServer over stubs/site on a free local port, and gives its address.
+    ''' </summary>
+    Private Function StartSearchServer() As String
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+        SearchServer.Start(port)
+        Return "http://127.0.0.1:" & port & "/"
+    End Function
+
     Private Function Headings(f As Form1) As String
         Return String.Join(" / ", f.tblHTag.Rows.Cast(Of DataRow).Select(Function(r) r("タグ") & "," & r("見出し")))
     End Function
@@ -56,5 +68,22 @@ Public Class FormTests
             f.tblHTag.Rows.Add("H3", "小")
             Assert.Equal("H2,見出し" & vbCrLf & "H3,小" & vbCrLf, f.SetSaveDat())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchListsTheHitsAndABlankKeywordClearsThem()
+        Dim server As String = StartSearchServer()
+        Using f = ShownForm1()
+            My.Settings("SearchURL") = server & "search?hl=ja&q="
+            f.txtKeyword.Text = "見出し"
+            f.cmdKensaku.PerformClick()
+            Assert.Equal("見出しの書き方 " & server & "kakikata.html / SEOと見出しタグ " & server & "seo.html",
+                         String.Join(" / ", f.tblResult.Rows.Cast(Of DataRow).Select(Function(r) r("タイトル") & " " & r("URL"))))
+
+            f.txtKeyword.Text = " "
+            f.cmdKensaku.PerformClick()
+            Assert.Equal(0, f.tblResult.Rows.Count)
+        End Using
+        My.Settings.Reload()
     End Sub
 End Class

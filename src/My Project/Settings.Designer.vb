@@ -23,6 +23,17 @@ Namespace My
                 Me("Timeout") = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' The search address up to q=; GetGoogle appends the encoded keyword.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.google.com/search?hl=ja&lr=lang_ja&ie=utf-8&oe=utf-8&num=15&q=")> _
+        Public ReadOnly Property SearchURL() As String
+            Get
+                Return CType(Me("SearchURL"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
