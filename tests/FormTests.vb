@@ -86,4 +86,38 @@ Public Class FormTests
         End Using
         My.Settings.Reload()
     End Sub
+
+    <Fact>
+    Public Sub HeadingCheckListsTheTypedPagesHeadings()
+        Dim server As String = StartSearchServer()
+        Using f = ShownForm1()
+            f.txtURL.Text = server & "kakikata.html"
+            f.cmdCheck.PerformClick()
+            Assert.Equal("H1,見出しの書き方 / H2,はじめに / H2,見出しの構造 / H3,【画像】 / H4,まとめ", Headings(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HeadingCheckPastTheTimeoutShowsTheMessageAndNoRows()
+        Dim silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        silent.Start()
+        My.Settings.Timeout = 1
+        My.Settings.Save()
+        Dim message As Form = Nothing
+        Using f = ShownForm1(), closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        message = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o IsNot f)
+                                        If message IsNot Nothing Then message.Close()
+                                    End Sub
+            f.tblHTag.Rows.Add("H1", "前の結果")
+            f.txtURL.Text = "http://127.0.0.1:" & CType(silent.LocalEndpoint, Net.IPEndPoint).Port & "/"
+            closer.Start()
+            f.cmdCheck.PerformClick()
+            Assert.NotNull(message)
+            Assert.Equal(0, f.tblHTag.Rows.Count)
+        End Using
+        silent.Stop()
+        My.Settings.Timeout = 10
+        My.Settings.Save()
+    End Sub
 End Class
