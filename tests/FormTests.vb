@@ -120,4 +120,30 @@ Public Class FormTests
         My.Settings.Timeout = 10
         My.Settings.Save()
     End Sub
+
+    <Fact>
+    Public Sub SiteDisplayHandsTheTypedURLToXdgOpen()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        Dim opener As String = IO.Path.Combine(folder, "xdg-open")
+        IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > """ & folder & "/opened""" & vbLf)
+        Shell("chmod +x " & opener, AppWinStyle.Hide, True)
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & path)
+        Try
+            Using f = ShownForm1()
+                f.txtURL.Text = "http://example.test/page.html?a=1&b=2"
+                f.cmdSiteDisp.PerformClick()
+            End Using
+            Dim opened As String = IO.Path.Combine(folder, "opened")
+            For i As Integer = 1 To 100
+                If IO.File.Exists(opened) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal("http://example.test/page.html?a=1&b=2", IO.File.ReadAllText(opened))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
 End Class
