@@ -135,7 +135,7 @@ Public Class Form1
                 Loop Until webSourceGet.ReadyState = WebBrowserReadyState.Complete And Not webSourceGet.IsBusy
                 Timer1.Enabled = False
 
-                Dim b As Byte() = New Byte(webSourceGet.DocumentStream.Length) {}
+                Dim b As Byte() = New Byte(webSourceGet.DocumentStream.Length - 1) {}
                 webSourceGet.DocumentStream.Read(b, 0, CInt(webSourceGet.DocumentStream.Length))
                 ' The bytes are decoded with the charset the browser reports for the document.
                 Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(webSourceGet.Document.Encoding)
@@ -151,27 +151,29 @@ Public Class Form1
                     request.UserAgent = sUserAgent
                 End If
 
-                Dim response As HttpWebResponse = request.GetResponse()
-                Dim enc As Encoding
-                ' A response with no charset is read as UTF-8.
-                If response.CharacterSet = "" Then
-                    enc = Encoding.GetEncoding("UTF-8")
-                Else
-                    ' 文字コードを指定する
-                    enc = Encoding.GetEncoding(response.CharacterSet)
-                End If
-                Console.WriteLine("charset=" + response.CharacterSet)
+                Using response As HttpWebResponse = request.GetResponse()
+                    Dim enc As Encoding
+                    ' A response with no charset is read as UTF-8.
+                    If response.CharacterSet = "" Then
+                        enc = Encoding.GetEncoding("UTF-8")
+                    Else
+                        ' 文字コードを指定する
+                        enc = Encoding.GetEncoding(response.CharacterSet)
+                    End If
+                    Console.WriteLine("charset=" + response.CharacterSet)
 
-                'テキストの取得
-                Dim resStream As Stream = response.GetResponseStream()
-                Dim sr As StreamReader = New StreamReader(resStream, enc)
-                resData = sr.ReadToEnd()
+                    'テキストの取得
+                    Dim resStream As Stream = response.GetResponseStream()
+                    Dim sr As StreamReader = New StreamReader(resStream, enc)
+                    resData = sr.ReadToEnd()
 
-                sr.Close()
+                    sr.Close()
+                End Using
             End If
 
             Return resData
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Return ""
         End Try
     End Function
@@ -468,7 +470,10 @@ Public Class Form1
             ' Each grid row becomes one line, e.g. "H2,概要" followed by CRLF. An empty grid gives
             ' "", and cmdSave then opens no dialog.
             sBuf = sBuf + gridHTag.Rows(i).Cells(gridHTag.Columns("タグ").Index).Value + ","
-            sBuf += gridHTag.Rows(i).Cells(gridHTag.Columns("見出し").Index).Value
+            Dim sMidashi As String = gridHTag.Rows(i).Cells(gridHTag.Columns("見出し").Index).Value
+            ' A heading holding a comma or a quote is put in quotes, its quotes doubled.
+            If sMidashi.Contains(",") Or sMidashi.Contains("""") Then sMidashi = """" & sMidashi.Replace("""", """""") & """"
+            sBuf += sMidashi
             sBuf += vbCrLf
         Next
 
