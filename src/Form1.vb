@@ -56,7 +56,6 @@ Public Class Form1
         ' This depends on the class names in Google's markup. If they change, nothing matches and
         ' the list stays empty.
         Dim rc As MatchCollection = Regex.Matches(sData, "<div class=""TbwUpd NJjxre"">(.*?)</h3>")
-        sDisp = ""
         Dim count As Integer = 0
         For Each m As Match In rc
             Dim sTitle As String = ""
@@ -211,7 +210,7 @@ Public Class Form1
             sData = sData.Replace("</H4>", "</h4>")
             sData = sData.Replace("<IMG", "<img")
 
-            Dim s As String = GetHTag(sData)
+            GetHTag(sData)
 
         End If
 
@@ -463,8 +462,6 @@ Public Class Form1
     End Sub
 
     Public Function SetSaveDat() As String
-        Dim sResult As String = ""
-
         Dim sBuf As String = ""
         For i As Integer = 0 To gridHTag.RowCount - 1
             ' Each grid row becomes one line, e.g. "H2,概要" followed by CRLF. An empty grid gives
@@ -477,9 +474,7 @@ Public Class Form1
             sBuf += vbCrLf
         Next
 
-        sResult = sBuf
-
-        Return sResult
+        Return sBuf
 
     End Function
 
