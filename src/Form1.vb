@@ -227,10 +227,10 @@ Public Class Form1
 
         sHtml = sHtml.Replace(vbCrLf, "")
         sHtml = sHtml.Replace(vbTab, "")
-        sHtml = sHtml.Replace(Chr(10), "")
-        sHtml = sHtml.Replace(Chr(13), "")
+        sHtml = sHtml.Replace(vbLf, "")
+        sHtml = sHtml.Replace(vbCr, "")
         '全ての「"」を削除
-        sHtml = sHtml.Replace(Chr(34), "")
+        sHtml = sHtml.Replace(ControlChars.Quote, "")
         '全ての「&lt;」を削除
         sHtml = sHtml.Replace("&lt;", "")
         '全ての「&gt;」を削除
