@@ -102,7 +102,7 @@ Public Class Form1
     '
     'Webサイトに接続するための共通関数
     '
-    '   sReqestUriString：URL
+    '   sRequestUriString：URL
     '   sUserAgent：ユーザーエージェント
     '
     '***************************************************************
